@@ -35,8 +35,8 @@ Public Class SendNewMsg
     Private Sub SendNewMsg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         LblSearch.Text = ""
         Me.CreateListColumn()
-        SetWindowTheme(LvPartyList.Handle, "explorer", Nothing)
-        SetWindowTheme(LvFileList.Handle, "explorer", Nothing)
+        SetWindowTheme(LvPartyList.Handle, "explorer", "")
+        SetWindowTheme(LvFileList.Handle, "explorer", "")
 
 
         StrQry = "Select * From WaConPrMaster Where ColIsAuth = 'Y' Order By ColFirmNo, ColPrName"

@@ -140,7 +140,7 @@ Public Class SendNewMsg
                 Dim lvi As ListViewItem
                 AddImages16(strName)
                 ' The item's image key is the full path, the same key that AddImages16 used.
-                lvi = New ListViewItem(strName.Substring(strName.LastIndexOf("\"c) + 1), strName)
+                lvi = New ListViewItem(Path.GetFileName(strName), strName)
                 lvi.SubItems.Add(strName)
                 lvi.SubItems.Add("")
 

@@ -1,6 +1,7 @@
 ' Stand-in for the OLE DB provider, which can't be had off Windows: the few members that
 ' PelraVel calls, handing every call on to the SQLite database that the connection string's
 ' Data Source names (Mono.Data.Sqlite).
+Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
@@ -46,9 +47,11 @@ Namespace Global.System.Data.OleDb
             Return ToSqlite.ExecuteNonQuery
         End Function
 
-        ' OLE DB binds parameters by position, so they are handed on without their names.
+        ' OLE DB binds parameters by position, whatever their names: each @name outside a quoted
+        ' string becomes a "?", and the values are handed on in the order they were added.
         Private Function ToSqlite() As SqliteCommand
-            Dim cmd As New SqliteCommand(CommandText, Connection.Sqlite)
+            Dim Sql As String = Regex.Replace(CommandText, "'[^']*'|@\w+", Function(m) If(m.Value.StartsWith("'"), m.Value, "?"))
+            Dim cmd As New SqliteCommand(Sql, Connection.Sqlite)
             For Each value In Parameters.Values
                 cmd.Parameters.Add(New SqliteParameter With {.Value = value})
             Next

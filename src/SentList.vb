@@ -54,7 +54,12 @@ Public Class SentList
             ' user sees "File not found".
             Dim strFile As String = lvSentList.SelectedItems(0).Tag & ""
             If File.Exists(strFile) Then
+#If MONO Then
+                ' Mono's Process.Start does not hand a document to xdg-open, so it is called here.
+                Process.Start("xdg-open", """" & strFile.Replace("\", "/") & """")
+#Else
                 Process.Start(strFile)
+#End If
             Else
                 MsgBox("File not found", , My.Application.Info.Title)
             End If

@@ -35,8 +35,14 @@ Public Class SendNewMsg
     Private Sub SendNewMsg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         LblSearch.Text = ""
         Me.CreateListColumn()
+#If MONO Then
+        ' Mono cannot marshal Nothing for a Declare's ByVal String, so an empty list is passed.
         SetWindowTheme(LvPartyList.Handle, "explorer", "")
         SetWindowTheme(LvFileList.Handle, "explorer", "")
+#Else
+        SetWindowTheme(LvPartyList.Handle, "explorer", Nothing)
+        SetWindowTheme(LvFileList.Handle, "explorer", Nothing)
+#End If
 
 
         StrQry = "Select * From WaConPrMaster Where ColIsAuth = 'Y' Order By ColFirmNo, ColPrName"

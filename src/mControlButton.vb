@@ -56,9 +56,10 @@ Namespace TheConnector
         End Function
 
         Private Function BoxAt(ByVal x As Integer) As String
+            Dim Shown As List(Of String) = Boxes()
             Dim Index As Integer = (Width - 1 - x) \ BoxWidth
-            If x < 0 OrElse Index >= Boxes.Count Then Return Nothing
-            Return Boxes(Index)
+            If x < 0 OrElse Index >= Shown.Count Then Return Nothing
+            Return Shown(Index)
         End Function
 
         ' Docked right, the box keeps the title bar's height rather than its parent's.

@@ -72,6 +72,7 @@ Public Class SendNewMsg
                 TmpLvi.SubItems.Add(rdr!ColPrArea & "")
                 LvPartyList.Items.Add(TmpLvi)
             Loop
+            rdr.Close()
             If LvPartyList.Items.Count > 0 Then
                 LvPartyList.Items(0).Selected = True
                 LvPartyList.Select()

@@ -41,6 +41,7 @@ Public Class SentList
 
             lvSentList.Items.Add(objLVwItem)
         End While
+        rdr.Close()
 
     End Sub
 

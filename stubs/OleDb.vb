@@ -87,5 +87,9 @@ Namespace Global.System.Data.OleDb
                 Return Reader(name)
             End Get
         End Property
+
+        Public Sub Close()
+            Reader.Close()
+        End Sub
     End Class
 End Namespace

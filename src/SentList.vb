@@ -28,8 +28,8 @@ Public Class SentList
         ' Sub-items must follow the column order: city, mobile, file name, date and time, status.
         While rdr.Read
             objLVwItem = New ListViewItem
-            objLVwItem.Text = rdr("PrName")
-            objLVwItem.SubItems.Add(rdr("PrCity"))
+            objLVwItem.Text = rdr("PrName") & ""
+            objLVwItem.SubItems.Add(rdr("PrCity") & "")
             objLVwItem.SubItems.Add(rdr("PrMobNo"))
             ' Shows only the file name, e.g. "C:\Out\bill.pdf" shows "bill.pdf"; the full path
             ' goes to the Tag for opening.

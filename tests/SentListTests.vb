@@ -2,13 +2,15 @@ Public Class SentListTests
     Private Const Sent As String = "Insert Into WaConSent Values ('7', '1', 'Alpha Firm', '9000000001', '{0}', 'Y', '2026-12-14 10:30', 'N');"
 
     <Fact>
-    Public Sub ListsTheUploadedRowsOfKnownParties()
+    Public Sub ListsTheUploadedRowsOfKnownPartiesWithOrWithoutACity()
         NewDatabase(Parties & String.Format(Sent, "C:\Out\bill.pdf") &
                     "Insert Into WaConSent Values ('7', '1', 'Alpha Firm', '9000000001', 'C:\Out\queued.pdf', 'N', Null, Null), " &
-                    "('7', '9', 'Other Firm', '9000000001', 'C:\Out\stray.pdf', 'Y', '2026-12-14 10:31', 'Y');")
+                    "('7', '9', 'Other Firm', '9000000001', 'C:\Out\stray.pdf', 'Y', '2026-12-14 10:31', 'Y'), " &
+                    "('7', '1', 'Alpha Firm', '9000000005', 'C:\Out\note.pdf', 'Y', '2026-12-14 10:32', 'Y');" &
+                    "Insert Into WaConPrMaster Values ('1', 'Alpha Firm', 'P5', 'No City Co', Null, 'West', '9000000005', 'Y');")
         Using Form = Open(Of SentList)()
             Dim Row = Form.lvSentList.Items.Cast(Of ListViewItem).Select(Function(Item) String.Join("|", Item.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(Part) Part.Text)))
-            Assert.Equal({"Mehta Stores|Mumbai|9000000001|bill.pdf|2026-12-14 10:30|N"}, Row)
+            Assert.Equal({"Mehta Stores|Mumbai|9000000001|bill.pdf|2026-12-14 10:30|N", "No City Co||9000000005|note.pdf|2026-12-14 10:32|Y"}, Row)
         End Using
     End Sub
 

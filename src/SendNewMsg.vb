@@ -22,6 +22,8 @@ Public Class SendNewMsg
                                           ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
     End Function
 
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
+
     Private Const SHGFI_ICON = &H100
     Private Const SHGFI_SMALLICON = &H1
     Private Const SHGFI_LARGEICON = &H0
@@ -171,6 +173,7 @@ Public Class SendNewMsg
         ' With SHGFI_ICON Or SHGFI_SMALLICON, sh.hIcon receives the small icon.
         hImg = SHGetFileInfo(strFileName, 0, sh, Marshal.SizeOf(sh), SHGFI_ICON Or SHGFI_SMALLICON)
         bm = System.Drawing.Icon.FromHandle(sh.hIcon).ToBitmap
+        DestroyIcon(sh.hIcon)
         Icons16.Images.Add(strFileName.ToString, bm)
     End Sub
 
@@ -182,6 +185,7 @@ Public Class SendNewMsg
         sh.szTypeName = New String(Chr(0), 80)
         hImg = SHGetFileInfo(strFileName, 0, sh, Marshal.SizeOf(sh), SHGFI_ICON)
         bm = System.Drawing.Icon.FromHandle(sh.hIcon).ToBitmap
+        DestroyIcon(sh.hIcon)
         Icons32.Images.Add(strFileName.ToString, bm)
     End Sub
 

@@ -1,6 +1,7 @@
-/* Stand-in for the Windows DLLs uxtheme and shell32, which can't be had off Windows.
-   src/PelraVel.vbproj builds it into libuxtheme.so and libshell32.so beside PelraVel.exe.
-   SetWindowTheme does nothing; SHGetFileInfo gives a blank placeholder icon made by libgdiplus. */
+/* Stand-in for the Windows DLLs uxtheme, shell32 and user32, which can't be had off Windows.
+   src/PelraVel.vbproj builds it into libuxtheme.so, libshell32.so and libuser32.so beside
+   PelraVel.exe. SetWindowTheme does nothing; SHGetFileInfo gives a blank placeholder icon made
+   by libgdiplus, which DestroyIcon frees. */
 
 int GdipCreateBitmapFromScan0(int width, int height, int stride, int format, void *scan0, void **bitmap);
 int GdipCreateHICONFromBitmap(void *bitmap, void **hicon);
@@ -24,4 +25,9 @@ void *SHGetFileInfo(const void *path, int attributes, void **info, int size, int
     GdipCreateHICONFromBitmap(bitmap, info);
     GdipDisposeImage(bitmap);
     return (void *)1;
+}
+
+int DestroyIcon(void *icon)
+{
+    return GdipDisposeImage(icon) == 0;
 }

@@ -115,7 +115,7 @@ Public Class SendNewMsg
     End Sub
 
 
-    Private Sub LvPrartyList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles LvPartyList.KeyDown
+    Private Sub LvPartyList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles LvPartyList.KeyDown
         If e.KeyCode = Keys.Enter Then
             If LvPartyList.SelectedItems.Count = 0 Then Exit Sub
             If LvPartyList.SelectedItems(0).Checked = False Then

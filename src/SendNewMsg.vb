@@ -133,8 +133,6 @@ Public Class SendNewMsg
     End Sub
 
     Private Sub BtnSelectFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelectFile.Click
-        Dim i As New ImageList
-
         Dim fd As New OpenFileDialog
         fd.Title = "Select File(s) To Send"
         ' The dialog starts at the drive root of the startup path, with the trailing backslash
@@ -164,29 +162,27 @@ Public Class SendNewMsg
 
     'This method converts the file’s image associated with the ListView control by default to a 16x16 image.
     Private Sub AddImages16(ByVal strFileName As String)
-        Dim hImg As IntPtr
         Dim bm As Bitmap
         Dim sh As SHFILEINFO = New SHFILEINFO
         ' The strings are pre-filled to the fixed ByValTStr sizes of 260 and 80 characters.
         sh.szDisplayName = New String(Chr(0), MAX_PATH)
         sh.szTypeName = New String(Chr(0), 80)
         ' With SHGFI_ICON Or SHGFI_SMALLICON, sh.hIcon receives the small icon.
-        hImg = SHGetFileInfo(strFileName, 0, sh, Marshal.SizeOf(sh), SHGFI_ICON Or SHGFI_SMALLICON)
+        SHGetFileInfo(strFileName, 0, sh, Marshal.SizeOf(sh), SHGFI_ICON Or SHGFI_SMALLICON)
         bm = System.Drawing.Icon.FromHandle(sh.hIcon).ToBitmap
         DestroyIcon(sh.hIcon)
-        Icons16.Images.Add(strFileName.ToString, bm)
+        Icons16.Images.Add(strFileName, bm)
     End Sub
 
     Private Sub AddImages32(ByVal strFileName As String)
-        Dim hImg As IntPtr
         Dim bm As Bitmap
         Dim sh As SHFILEINFO = New SHFILEINFO
         sh.szDisplayName = New String(Chr(0), MAX_PATH)
         sh.szTypeName = New String(Chr(0), 80)
-        hImg = SHGetFileInfo(strFileName, 0, sh, Marshal.SizeOf(sh), SHGFI_ICON)
+        SHGetFileInfo(strFileName, 0, sh, Marshal.SizeOf(sh), SHGFI_ICON)
         bm = System.Drawing.Icon.FromHandle(sh.hIcon).ToBitmap
         DestroyIcon(sh.hIcon)
-        Icons32.Images.Add(strFileName.ToString, bm)
+        Icons32.Images.Add(strFileName, bm)
     End Sub
 
     Private Sub BtnClearAllFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClearAllFiles.Click

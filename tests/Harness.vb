@@ -18,8 +18,13 @@ Module Harness
     ' Makes the tables anew and runs the given SQL on them; the program's folder becomes a new one.
     Sub NewDatabase(ByVal sql As String)
         Execute("Drop Table If Exists WaConPrMaster; Drop Table If Exists WaConSent; " & File.ReadAllText("Schema.sql") & sql)
-        StrMainExePath = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName)).FullName
+        StrMainExePath = NewFolder()
     End Sub
+
+    ' A new empty folder under the temporary folder.
+    Function NewFolder() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName)).FullName
+    End Function
 
     Sub Execute(ByVal sql As String)
         Using Con As New SqliteConnection("Data Source=PelraVel.Tests.db"), Cmd As New SqliteCommand(sql, Con)

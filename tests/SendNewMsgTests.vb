@@ -3,7 +3,7 @@ Public Class SendNewMsgTests
 
     ' Files to send, in a folder of their own.
     Private Function NewFiles(ParamArray names() As String) As String()
-        Dim Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName)).FullName
+        Dim Folder As String = NewFolder()
         For Each Name In names
             File.WriteAllText(Path.Combine(Folder, Name), Name)
         Next

@@ -17,7 +17,7 @@ Public Class SentListTests
     <Fact>
     Public Sub OpenHandsTheSelectedFileToTheDesktopsOpener()
         ' With no desktop application to be found, xdg-open runs $BROWSER on the file.
-        Dim Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName)).FullName
+        Dim Folder As String = NewFolder()
         For Each Name In {"XDG_DATA_HOME", "XDG_DATA_DIRS", "XDG_CONFIG_HOME", "XDG_CONFIG_DIRS"}
             Environment.SetEnvironmentVariable(Name, Folder)
         Next
